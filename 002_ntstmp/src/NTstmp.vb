@@ -87,7 +87,7 @@ Public Class NTstmp
             FileLastDate = CStr(System.IO.File.GetLastWriteTime(FullFilePath))
 
             '================== リストボックスに追加する.
-            Dim listTemp As String() = {FileNM, FileSize, FileCreateDate, FileLastDate}
+            Dim listTemp As String() = {FileNM, FileSize, FileLastDate, FileCreateDate}
             ListView1.Items.Add(New ListViewItem(listTemp))
 
             'ファイル数を加算
@@ -219,11 +219,11 @@ Public Class NTstmp
                 ' GetAttribute returns Nothing for a value outside 0 to 4, leaving the cell empty.
                 .Item("ファイル属性変更前") = GetAttribute(drSrcHistoryFileInfo("BeforeChangeAttribute"))
                 .Item("ファイル属性変更後") = GetAttribute(drSrcHistoryFileInfo("AfterChangeAttribute"))
-                .Item("ファイル作成日変更前") = Format(drSrcHistoryFileInfo("BeforeChangeCreationTime"), "yyyy/MM/dd hh:mm:ss")
-                .Item("ファイル作成日変更後") = Format(drSrcHistoryFileInfo("AfterChangeCreationTime"), "yyyy/MM/dd hh:mm:ss")
-                .Item("ファイル更新日変更前") = Format(drSrcHistoryFileInfo("BeforeChangeLastWriteTime"), "yyyy/MM/dd hh:mm:ss")
-                .Item("ファイル更新日変更後") = Format(drSrcHistoryFileInfo("AfterChangeLastWriteTime"), "yyyy/MM/dd hh:mm:ss")
-                .Item("変更日") = Format(drSrcHistoryFileInfo("ChangeDay"), "yyyy/MM/dd hh:mm:ss")
+                .Item("ファイル作成日変更前") = Format(drSrcHistoryFileInfo("BeforeChangeCreationTime"), "yyyy/MM/dd HH:mm:ss")
+                .Item("ファイル作成日変更後") = Format(drSrcHistoryFileInfo("AfterChangeCreationTime"), "yyyy/MM/dd HH:mm:ss")
+                .Item("ファイル更新日変更前") = Format(drSrcHistoryFileInfo("BeforeChangeLastWriteTime"), "yyyy/MM/dd HH:mm:ss")
+                .Item("ファイル更新日変更後") = Format(drSrcHistoryFileInfo("AfterChangeLastWriteTime"), "yyyy/MM/dd HH:mm:ss")
+                .Item("変更日") = Format(drSrcHistoryFileInfo("ChangeDay"), "yyyy/MM/dd HH:mm:ss")
             End With
 
             dtHistoryFileInfo.Rows.Add(drHistoryFileInfo)
