@@ -24,7 +24,35 @@ Public Class CHistory
         Public dtFileCreationTimeHenkogo As DateTime
     End Structure
 
+    ''' <summary>
+    ''' 履歴ファイルの中身を変更ごとの情報で取得します
+    ''' </summary>
+    ''' <returns>履歴ファイルの順の変更情報。履歴がないときはNothing</returns>
     Public Function GetHistoryFileInfo() As HistoryFileInfo()
+
+        Dim ds As DataSet = GetDsHistoryFileInfo()
+
+        If ds Is Nothing Then
+            Return Nothing
+        End If
+
+        Dim drRows As DataRowCollection = ds.Tables(0).Rows
+        Dim hfiFileInfo(drRows.Count - 1) As HistoryFileInfo
+
+        For i As Integer = 0 To drRows.Count - 1
+            With hfiFileInfo(i)
+                .strFilePathHenkomae = CStr(drRows(i)("BeforeChangeFileName"))
+                .strFilePathHenkogo = CStr(drRows(i)("AfterChangeFileName"))
+                .lngFileAttributesHenkomae = CLng(drRows(i)("BeforeChangeAttribute"))
+                .lngFileAttributesHenkogo = CLng(drRows(i)("AfterChangeAttribute"))
+                .dtFileCreationTimeHenkomae = CDate(drRows(i)("BeforeChangeCreationTime"))
+                .dtFileCreationTimeHenkogo = CDate(drRows(i)("AfterChangeCreationTime"))
+                .dtFileLastWriteTimeHenkomae = CDate(drRows(i)("BeforeChangeLastWriteTime"))
+                .dtFileLastWriteTimeHenkogo = CDate(drRows(i)("AfterChangeLastWriteTime"))
+            End With
+        Next
+
+        Return hfiFileInfo
 
     End Function
 
