@@ -92,7 +92,7 @@ Public Class CFile
         Try
 
             'ファイル名を変更する
-            finfo.MoveTo(GetFileNamePath(strFile) & strNewFileName)
+            finfo.MoveTo(GetFileNamePath(strFile) & "\" & strNewFileName)
 
             Return True
 
