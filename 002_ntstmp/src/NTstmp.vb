@@ -246,8 +246,8 @@ Public Class NTstmp
         Label9.Text = CStr(System.IO.File.GetCreationTime(str_filepath)) '作成日時
         Label10.Text = CStr(System.IO.File.GetLastWriteTime(str_filepath)) '更新日時      
         'タイムスタンプの変更タブの日付をセット
-        dtpCreateDate.Text = CStr(System.IO.File.GetCreationTime(str_filepath)) '作成日時　
-        dtpUpDate.Text = CStr(System.IO.File.GetLastWriteTime(str_filepath)) '更新日時        
+        dtpCreateDate.Value = System.IO.File.GetCreationTime(str_filepath) '作成日時　
+        dtpUpDate.Value = System.IO.File.GetLastWriteTime(str_filepath) '更新日時        
 
         Dim FileAttr As System.IO.FileAttributes
         FileAttr = System.IO.File.GetAttributes(str_filepath)
