@@ -10,6 +10,15 @@ Public Class DriveListBox
     End Sub
 
     ''' <summary>
+    ''' A choice raises SelectedIndexChanged even when it is the drive already shown, since a machine
+    ''' with one root has no other drive to choose.
+    ''' </summary>
+    Protected Overrides Sub OnSelectionChangeCommitted(ByVal e As System.EventArgs)
+        MyBase.OnSelectionChangeCommitted(e)
+        OnSelectedIndexChanged(e)
+    End Sub
+
+    ''' <summary>
     ''' The chosen drive.
     ''' </summary>
     Public ReadOnly Property Drive() As String
