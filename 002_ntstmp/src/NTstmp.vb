@@ -40,6 +40,7 @@ Public Class NTstmp
         Try
             'ディレクトリーリストボックスを選択済ドライブにあわせる
             DirListBox1.Path = DriveListBox1.Drive
+            GetFile(DirListBox1.Path)
         Catch ex As Exception
             lbl_msg.Text = ex.Message
         End Try

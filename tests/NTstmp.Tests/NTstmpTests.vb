@@ -83,6 +83,7 @@ Public Class NTstmpTests
         frm.DriveListBox1.SelectedIndex = -1
         frm.DriveListBox1.SelectedIndex = 0
         Assert.Equal(frm.DriveListBox1.Drive, frm.DirListBox1.Path)
+        Assert.Null(Item("a.txt"))
     End Sub
 
     <Fact>
