@@ -120,7 +120,7 @@ Public Class ListViewItemComparer
                 Exit Select
             Case ComparerMode.Integer
                 ' Text must parse as a whole number, or Integer.Parse throws.
-                result = Integer.Parse(lvix.SubItems(_column).Text) - Integer.Parse(lviy.SubItems(_column).Text)
+                result = Integer.Parse(lvix.SubItems(_column).Text).CompareTo(Integer.Parse(lviy.SubItems(_column).Text))
                 Exit Select
             Case ComparerMode.DateTime
                 ' Text is parsed with the current culture's date formats.
