@@ -384,6 +384,7 @@ Public Class NTstmp
                         ' The rename happens first, so the timestamp and attribute calls below
                         ' must use this new path rather than str_path.
                         strFlPathNm = objFile.GetFileNamePath(str_path) & "\" & TextBox1.Text
+                        ListView1.SelectedItems.Item(0).Text = TextBox1.Text
                     End If
                 End If
             End If
@@ -427,6 +428,7 @@ Public Class NTstmp
             If lngFukusu = 1 Then
                 FileInfoHistory.strFilePathHenkomae = strFoldaPath & Label6.Text
                 FileInfoHistory.strFilePathHenkogo = strFoldaPath & TextBox1.Text
+                Label6.Text = TextBox1.Text
             Else
                 FileInfoHistory.strFilePathHenkomae = strFlPathNm
                 FileInfoHistory.strFilePathHenkogo = strFlPathNm

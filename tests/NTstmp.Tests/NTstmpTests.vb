@@ -138,6 +138,12 @@ Public Class NTstmpTests
         Assert.Equal(strDir & "\new.txt", History()(0)("ファイル名変更後"))
         Assert.Equal("読取り専用ファイル", History()(0)("ファイル属性変更後"))
         Assert.Equal("2031/02/03 04:05:06", History()(0)("ファイル更新日変更後"))
+
+        ' The list shows the new name, so the file can be changed again.
+        Assert.Equal("new.txt", frm.ListView1.SelectedItems(0).Text)
+        frm.dtpUpDate.Value = dtStamp.AddDays(1)
+        frm.Button1.PerformClick()
+        Assert.Equal(dtStamp.AddDays(1), File.GetLastWriteTime(strNew))
     End Sub
 
     <Fact>
