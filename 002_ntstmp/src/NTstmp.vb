@@ -348,7 +348,7 @@ Public Class NTstmp
 
         Dim strFlPathNm As String
 
-        Dim lngflattr As Integer
+        Dim lngflattr As Integer = -1
         Dim CHistory As New CNTSTMP.CHistory
         Dim FileInfoHistory As CNTSTMP.CHistory.HistoryFileInfo
         FileInfoHistory = New CNTSTMP.CHistory.HistoryFileInfo
@@ -410,8 +410,8 @@ Public Class NTstmp
                 Case "圧縮ファイル"
                     lngflattr = 4
             End Select
-            ' When Label7 is empty or holds no known name, lngflattr stays 0, the archive index.
-            ' That value is compared here and stored as the old attribute.
+            ' When Label7 is empty or holds no known name, lngflattr stays -1, so the attribute is
+            ' written only when one is chosen in ComboBox1.
             If lngflattr <> ComboBox1.SelectedIndex Then
                 chg_filezokusei(strFlPathNm, ComboBox1.SelectedIndex)
             End If

@@ -147,6 +147,20 @@ Public Class NTstmpTests
     End Sub
 
     <Fact>
+    Public Sub UpdateKeepsTheFlagsOfAFileThatNoComboItemNames()
+        ' Mono reads a read-only dot file as ReadOnly and Hidden.
+        Dim strH As String = Path.Combine(strDir, ".h")
+        File.WriteAllText(strH, "h")
+        File.SetAttributes(strH, FileAttributes.ReadOnly)
+        Open()
+        Item(".h").Selected = True
+        frm.dtpUpDate.Value = dtStamp
+        frm.Button1.PerformClick()
+        Assert.Equal(dtStamp, File.GetLastWriteTime(strH))
+        Assert.True(File.GetAttributes(strH).HasFlag(FileAttributes.ReadOnly))
+    End Sub
+
+    <Fact>
     Public Sub UpdateRefusesAForbiddenOrListedName()
         Open()
         Item("a.txt").Selected = True
