@@ -122,7 +122,8 @@ Public Class NTstmp
         '4:圧縮・暗号化ファイル
         Dim filezokusei As System.IO.FileAttributes
         ' Indexes 0 to 4 follow the order of the combo items added in initialize, the names in
-        ' GetAttribute and the Label7 names in SetFile, so all four must change together.
+        ' GetAttribute and the Label7 names and faZokusei in SetFile, so all five must change
+        ' together.
         Select Case int_Attributes
             Case 0
                 filezokusei = System.IO.FileAttributes.Archive
@@ -357,8 +358,17 @@ Public Class NTstmp
         Dim strPath As String
         Dim lngRetHis As Long
         Dim strFoldaPath As String
+        Dim ftHenkomae As CNTSTMP.CFile.FileTime
+        Dim ftHenkogo As CNTSTMP.CFile.FileTime
+        Dim lngflattrHenkomae As Integer
+        ' The attributes of the combo indexes 0 to 4.
+        Dim faZokusei As System.IO.FileAttributes() = {System.IO.FileAttributes.Archive, System.IO.FileAttributes.ReadOnly, System.IO.FileAttributes.Hidden, System.IO.FileAttributes.System, System.IO.FileAttributes.Compressed}
         Try
             strFlPathNm = str_path
+            ' The labels hold the first selected file's values, so the history row takes this
+            ' file's own values from the file, before and after the change.
+            ftHenkomae = objFile.GetFileTimeStmp(str_path)
+            lngflattrHenkomae = Array.IndexOf(faZokusei, objFile.GetFileAttributes(str_path))
 
             ' lngFukusu is the number of selected files. Renaming is only done for a single file,
             ' since TextBox1 is cleared when several are selected.
@@ -389,11 +399,11 @@ Public Class NTstmp
                 End If
             End If
             '作成日,更新日の変更
-            If Label9.Text <> dtpCreateDate.Text Then
+            If CDate(Label9.Text) <> CDate(dtpCreateDate.Text) Then
                 chg_filecriatedate(strFlPathNm)
 
             End If
-            If Label10.Text <> dtpUpDate.Text Then
+            If CDate(Label10.Text) <> CDate(dtpUpDate.Text) Then
                 chg_fileupdate(strFlPathNm)
             End If
             '属性の変更
@@ -433,15 +443,14 @@ Public Class NTstmp
                 FileInfoHistory.strFilePathHenkomae = strFlPathNm
                 FileInfoHistory.strFilePathHenkogo = strFlPathNm
             End If
-            FileInfoHistory.lngFileAttributesHenkomae = lngflattr
-            FileInfoHistory.lngFileAttributesHenkogo = ComboBox1.SelectedIndex
-            ' CDate throws if the label is empty. The Catch then shows the failure message and no
-            ' history row is written, while changes already made to the file stay in place.
-            FileInfoHistory.dtFileCreationTimeHenkomae = CDate(Label9.Text)
-            FileInfoHistory.dtFileCreationTimeHenkogo = dtpCreateDate.Value
+            ftHenkogo = objFile.GetFileTimeStmp(strFlPathNm)
+            FileInfoHistory.lngFileAttributesHenkomae = lngflattrHenkomae
+            FileInfoHistory.lngFileAttributesHenkogo = Array.IndexOf(faZokusei, objFile.GetFileAttributes(strFlPathNm))
+            FileInfoHistory.dtFileCreationTimeHenkomae = ftHenkomae.dtCreate
+            FileInfoHistory.dtFileCreationTimeHenkogo = ftHenkogo.dtCreate
 
-            FileInfoHistory.dtFileLastWriteTimeHenkomae = CDate(Label10.Text)
-            FileInfoHistory.dtFileLastWriteTimeHenkogo = dtpUpDate.Value
+            FileInfoHistory.dtFileLastWriteTimeHenkomae = ftHenkomae.dtUpdate
+            FileInfoHistory.dtFileLastWriteTimeHenkogo = ftHenkogo.dtUpdate
 
             lngRetHis = CHistory.SetHistoryFileInfo(FileInfoHistory)
             '処理が終了しました。

@@ -178,19 +178,32 @@ Public Class NTstmpTests
 
     <Fact>
     Public Sub UpdateStampsSeveralFilesWithoutRenaming()
+        Dim strB As String = Path.Combine(strDir, "b.txt")
+        Dim dtOld As New DateTime(2020, 1, 2, 3, 4, 5)
+        File.SetLastWriteTime(strB, dtOld)
+        File.SetAttributes(strB, FileAttributes.ReadOnly)
         Open()
         Item("a.txt").Selected = True
         Item("b.txt").Selected = True
         Assert.False(frm.TextBox1.Enabled)
-        frm.dtpUpDate.Value = dtStamp
         frm.ComboBox1.SelectedIndex = 1
+        frm.Button1.PerformClick()
+
+        ' Only the attribute was chosen: b.txt keeps its own time, and its row holds its own values.
+        Assert.Equal(dtOld, File.GetLastWriteTime(strB))
+        Dim rowB As System.Data.DataRow = History().Table.Select("ファイル名変更後 LIKE '%b.txt'")(0)
+        Assert.Equal("読取り専用ファイル", rowB("ファイル属性変更前"))
+        Assert.Equal("2020/01/02 03:04:05", rowB("ファイル更新日変更前"))
+        Assert.Equal("2020/01/02 03:04:05", rowB("ファイル更新日変更後"))
+
+        frm.dtpUpDate.Value = dtStamp
         frm.Button1.PerformClick()
 
         For Each strName As String In New String() {"a.txt", "b.txt"}
             Assert.Equal(dtStamp, File.GetLastWriteTime(Path.Combine(strDir, strName)))
             Assert.Equal(FileAttributes.ReadOnly, File.GetAttributes(Path.Combine(strDir, strName)))
         Next
-        Assert.Equal(2, History().Count)
+        Assert.Equal(4, History().Count)
     End Sub
 
     <Fact>
