@@ -268,8 +268,7 @@ Public Class NTstmp
             Case System.IO.FileAttributes.System
                 Label7.Text = "システムファイル"
                 ComboBox1.SelectedIndex = 3
-            ' 2048 is the value of FileAttributes.Compressed.
-            Case 2048
+            Case System.IO.FileAttributes.Compressed
                 Label7.Text = "圧縮ファイル"
                 ComboBox1.SelectedIndex = 4
         End Select
