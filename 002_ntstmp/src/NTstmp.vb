@@ -144,25 +144,20 @@ Public Class NTstmp
     'ListViewコントロールにファイル一覧を表示させる
     Private Sub initialize()
         '属性コンボボックスに、属性を表示
-        Dim cbitems As ComboBox.ObjectCollection
-        cbitems = ComboBox1.Items
         'アーカイブファイル 		FileAttributes.Archive
         'ReadOnly　	            FileAttributes.ReadOnly
         'Hidden　	            FileAttributes.Hidden
         'System　	            FileAttributes.System
         'Compressed 　	        FileAttributes.Compressed
-        With cbitems
+        With ComboBox1.Items
             .Add("アーカイブファイル")
             .Add("読取り専用ファイル")
             .Add("隠しファイル")
             .Add("システムファイル")
             .Add("圧縮ファイル")
         End With
-        ' Only the local reference is dropped. The items stay in ComboBox1.
-        cbitems = Nothing
 
-        Dim lngFileNum As Long
-        lngFileNum = GetFile(DirListBox1.Path)
+        GetFile(DirListBox1.Path)
         ListView1.BackColor = System.Drawing.Color.Honeydew
         listViewItemSorter = New ListViewItemComparer()
         listViewItemSorter.ColumnModes = New ListViewItemComparer.ComparerMode() {ListViewItemComparer.ComparerMode.String, ListViewItemComparer.ComparerMode.Integer}
@@ -351,11 +346,9 @@ Public Class NTstmp
         Dim lngflattr As Integer = -1
         Dim CHistory As New CNTSTMP.CHistory
         Dim FileInfoHistory As CNTSTMP.CHistory.HistoryFileInfo
-        FileInfoHistory = New CNTSTMP.CHistory.HistoryFileInfo
         Dim objFile As CNTSTMP.CFile = New CNTSTMP.CFile
         Dim lngRet As Long
         Dim strPath As String
-        Dim lngRetHis As Long
         Dim strFoldaPath As String
         Dim ftHenkomae As CNTSTMP.CFile.FileTime
         Dim ftHenkogo As CNTSTMP.CFile.FileTime
@@ -451,7 +444,7 @@ Public Class NTstmp
             FileInfoHistory.dtFileLastWriteTimeHenkomae = ftHenkomae.dtUpdate
             FileInfoHistory.dtFileLastWriteTimeHenkogo = ftHenkogo.dtUpdate
 
-            lngRetHis = CHistory.SetHistoryFileInfo(FileInfoHistory)
+            CHistory.SetHistoryFileInfo(FileInfoHistory)
             '処理が終了しました。
             lbl_msg.Text = "変更しました。"
 
@@ -570,8 +563,7 @@ Public Class NTstmp
 
     Private Sub DirListBox1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles DirListBox1.DoubleClick
         'ディレクトリをリストボックスにセット
-        Dim i As Long
-        i = GetFile(DirListBox1.Path)
+        GetFile(DirListBox1.Path)
         clr_text()
     End Sub
 
