@@ -18,14 +18,13 @@ Public Class ListLineSort
     Public Function Compare( _
         ByVal x As Object, ByVal y As Object) As Integer _
         Implements IComparer.Compare
-        Dim iDsc As Boolean, iInt As Integer
+        Dim iInt As Integer
         Dim itemX As ListViewItem
         Dim itemY As ListViewItem
-        iDsc = True
         itemX = CType(x, ListViewItem)
         itemY = CType(y, ListViewItem)
         iInt = itemX.SubItems(p_col).Text.CompareTo(itemY.SubItems(p_col).Text)
-        If p_sortFlag = iDsc Then
+        If p_sortFlag Then
             Return (iInt)
         Else
             Return (iInt * -1)
