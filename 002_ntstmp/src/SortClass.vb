@@ -102,7 +102,7 @@ Public Class ListViewItemComparer
         _mode = ComparerMode.String
     End Sub
 
-    Public Function Compare(ByVal x As [Object], ByVal y As [Object]) As Integer Implements IComparer.Compare
+    Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
         Dim result As Integer = 0
         Dim lvix As ListViewItem = DirectCast(x, ListViewItem)
         Dim lviy As ListViewItem = DirectCast(y, ListViewItem)
@@ -115,16 +115,13 @@ Public Class ListViewItemComparer
 
         Select Case _mode
             Case ComparerMode.String
-                result = [String].Compare(lvix.SubItems(_column).Text, lviy.SubItems(_column).Text)
-                Exit Select
+                result = String.Compare(lvix.SubItems(_column).Text, lviy.SubItems(_column).Text)
             Case ComparerMode.Integer
                 ' Text must parse as a whole number, or Integer.Parse throws.
                 result = Integer.Parse(lvix.SubItems(_column).Text).CompareTo(Integer.Parse(lviy.SubItems(_column).Text))
-                Exit Select
             Case ComparerMode.DateTime
                 ' Text is parsed with the current culture's date formats.
                 result = DateTime.Compare(DateTime.Parse(lvix.SubItems(_column).Text), DateTime.Parse(lviy.SubItems(_column).Text))
-                Exit Select
         End Select
 
         If _order = SortOrder.Descending Then
