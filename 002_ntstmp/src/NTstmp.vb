@@ -598,10 +598,10 @@ Public Class NTstmp
         ' "0".
         If CDbl(txtSort.Text) = 0 Then
             ssort = False
-            txtSort.Text = CStr(-1)
+            txtSort.Text = "-1"
         Else
             ssort = True
-            txtSort.Text = CStr(0)
+            txtSort.Text = "0"
         End If
         ' A new sorter replaces the one set in initialize on every column click.
         ListView1.ListViewItemSorter = New ListLineSort(e.Column, ssort)
